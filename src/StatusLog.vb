@@ -1,0 +1,7 @@
+Public Class StatusLog
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' Removes every entry at once; this form offers no way to delete single lines.
+        lbStatus.Items.Clear()
+    End Sub
+End Class
