@@ -16,15 +16,14 @@ Public Class Preferences
         ' The folder must exist before OK may close the dialog; an empty box fails this check too.
         If Not System.IO.Directory.Exists(tbDirectory.Text) Then
             MsgBox("Directory " & tbDirectory.Text & " does not exist.")
-            ' btnOk carries DialogResult OK, so resetting it to None keeps the dialog open for the
-            ' user to correct the value.
-            Me.DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
         If Not IsNumeric(tbSettle.Text) Then
             MsgBox(tbSettle.Text & " is not numeric.")
-            Me.DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
+        ' btnOk carries no DialogResult: the dialog closes with OK only here, once both checks pass,
+        ' and stays open after either message for the user to correct the value.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 End Class

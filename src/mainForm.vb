@@ -4,9 +4,9 @@ Imports Microsoft.Win32
 Public Class mainForm
     Inherits System.Windows.Forms.Form
     Friend RegistryRoot As RegistryKey
-    Dim autoFolder As New IO.FileSystemWatcher()
+    Dim WithEvents autoFolder As New IO.FileSystemWatcher()
     Friend autoDirectory As String
-    Friend Declare Function FindWindowA Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Friend Declare Function FindWindowA Lib "user32.dll" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
     Friend Declare Function SetForegroundWindow Lib "user32.dll" (ByVal hwnd As IntPtr) As Boolean
     Friend Declare Function ShowWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal nCmdShow As Integer) As Boolean
     Friend Declare Function BringWindowToTop Lib "user32.dll" (ByVal hwnd As IntPtr) As Boolean
@@ -31,11 +31,9 @@ Public Class mainForm
             MsgBox("Bad settleTime value in registry, default of 60 seconds used.")
         End If
 
-        'If an auto directory is set, add handlers for file add and delete, and turn on the auto watcher
+        'If an auto directory is set, turn on the auto watcher (its Created and Deleted events are handled below)
         If autoDirectory <> "" Then
             autoFolder.Path = autoDirectory
-            AddHandler autoFolder.Created, AddressOf FileAdded
-            AddHandler autoFolder.Deleted, AddressOf FileDeleted
             autoFolder.EnableRaisingEvents = True
             AddLBItem("Watching " & autoDirectory)
         Else
@@ -50,7 +48,7 @@ Public Class mainForm
             Me.status.lbStatus.Invoke(d, New Object() {s})
         Else
             Me.status.lbStatus.Items.Add(s)
-            Me.niWatcher.Text = s
+            Me.niWatcher.Text = Strings.Left(s, 63) 'A tray tooltip must be shorter than 64 characters
         End If
     End Sub
     Delegate Sub MyMsgboxCallback(ByVal [s] As String)
@@ -110,7 +108,7 @@ Public Class mainForm
                 Case 1 'Only thumbs.db exists, so all files have been copied.
                     Dim tName() As String = IO.Directory.GetFiles(autoDirectory)
                     If tName.Count <> 1 Then Exit Select 'just to make sure we don't error below.
-                    If tName(0) = autoDirectory & "\thumbs.db" Then Return True
+                    If tName(0) = IO.Path.Combine(autoDirectory, "thumbs.db") Then Return True
                     Return False
                 Case Else : Return False
             End Select
@@ -121,11 +119,11 @@ Public Class mainForm
         End Try
     End Function
 
-    Friend Sub FileAdded(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs)
+    Friend Sub FileAdded(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs) Handles autoFolder.Created
         AddLBItem(e.Name & " was added.")
     End Sub
 
-    Friend Sub FileDeleted(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs)
+    Friend Sub FileDeleted(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs) Handles autoFolder.Deleted
         AddLBItem(e.Name & " was deleted.")
         StartTimer()
     End Sub
@@ -158,6 +156,7 @@ Public Class mainForm
     End Sub
 
     Private Sub cmnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuExit.Click
+        niWatcher.Visible = False
         Me.Close()
     End Sub
     Private Sub cmnuPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuPreferences.Click
@@ -168,6 +167,8 @@ Public Class mainForm
             settleTime = CInt(prefDialog.tbSettle.Text)
             SaveSetting("settleTime", settleTime.ToString)
             autoFolder.Path = autoDirectory
+            autoFolder.EnableRaisingEvents = True
+            AddLBItem("Watching " & autoDirectory)
         End If
     End Sub
 

@@ -1,0 +1,74 @@
+Public Class WatchTests
+    Inherits JobTest
+
+    <Fact>
+    Public Sub AddsAndDeletesAreLoggedAndADeleteStartsTheSettleTimer()
+        Dim folder As String = NewFolder()
+        Save("autoDirectory", folder)
+        Save("settleTime", "30")
+        Run(Sub(main)
+                main.Show()
+                Dim file As String = IO.Path.Combine(folder, "a.m4v")
+                IO.File.WriteAllText(file, "")
+                Assert.Contains("a.m4v was added.", Logged(main, "a.m4v was added."))
+                Assert.False(main.tmrSettle.Enabled)
+                IO.File.Delete(file)
+                Assert.Contains("a.m4v was deleted.", Logged(main, "a.m4v was deleted."))
+                Assert.True(WaitFor(Function() main.tmrSettle.Enabled))
+                Assert.Equal(30000, main.tmrSettle.Interval)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ALongMessageIsLoggedWholeAndTheTrayShowsItsStart()
+        Dim folder As String = NewFolder()
+        Save("autoDirectory", folder)
+        Save("settleTime", "30")
+        Run(Sub(main)
+                main.Show()
+                Dim name As String = New String("x"c, 70) & ".m4v"
+                IO.File.WriteAllText(IO.Path.Combine(folder, name), "")
+                Assert.Contains(name & " was added.", Logged(main, name & " was added."))
+                Assert.Equal((name & " was added.").Substring(0, 63), main.niWatcher.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyFolderSyncsTheITunesWindow()
+        Dim folder As String = NewFolder()
+        Save("autoDirectory", folder)
+        Save("settleTime", "1")
+        Run(Sub(main)
+                Dim iTunes As New Form With {.Text = "iTunes"}
+                iTunes.Show()
+                main.Show()
+                Dim file As String = IO.Path.Combine(folder, "a.m4v")
+                IO.File.WriteAllText(file, "")
+                IO.File.Delete(file)
+                Assert.Contains("Sync command sent to Apple TV", Logged(main, "Sync command sent to Apple TV"))
+                Assert.False(main.tmrSettle.Enabled)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheTimerWaitsWhileFilesRemainAndThumbsDbAloneCountsAsEmpty()
+        Dim folder As String = NewFolder()
+        Save("autoDirectory", folder)
+        Save("settleTime", "1")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "THUMBS.DB"), "")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "a.m4v"), "")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "b.m4v"), "")
+        Run(Sub(main)
+                Dim boxes = MessageBoxes()
+                main.Show()
+                IO.File.Delete(IO.Path.Combine(folder, "b.m4v"))
+                Assert.Contains("b.m4v was deleted.", Logged(main, "b.m4v was deleted."))
+                WaitFor(Function() False, 3)
+                Assert.True(main.tmrSettle.Enabled)
+                Assert.Equal("b.m4v was deleted.", Log(main).Last())
+                IO.File.Delete(IO.Path.Combine(folder, "a.m4v"))
+                Assert.Contains("Could not find iTunes.  Apple TV not synced.", Logged(main, "Could not find iTunes.  Apple TV not synced."))
+                Assert.True(WaitFor(Function() boxes.Count = 1))
+            End Sub)
+    End Sub
+End Class
