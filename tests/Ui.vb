@@ -1,7 +1,8 @@
 ' Drives the program's forms as a user would, on a thread of their own.
 Friend Module Ui
     Friend Const KeyPath As String = "Software\GarteBex\iTunesWatcher"
-    ' The dialogs answered in a test: Mono crashes at exit in the finalizer of a form left undisposed.
+    ' The dialogs answered in a test. Mono's finalizer of a form left undisposed lays it out on its
+    ' own thread, which crashes the process beside a thread that draws, or at exit.
     Private ReadOnly dialogs As New List(Of Form)
 
     ' Runs a test on a new thread. My.Forms keeps one default instance of each form a thread,
@@ -10,8 +11,10 @@ Friend Module Ui
         Dim failure As Exception = Nothing
         Dim thread As New Threading.Thread(
             Sub()
+                Dim main As mainForm = Nothing
                 Try
-                    body(My.MyProject.Forms.mainForm)
+                    main = My.MyProject.Forms.mainForm
+                    body(main)
                 Catch ex As Exception
                     failure = ex
                 Finally
@@ -19,6 +22,7 @@ Friend Module Ui
                         open.Dispose()
                     Next
                     dialogs.Clear()
+                    If main IsNot Nothing Then main.status.Dispose()
                 End Try
             End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
@@ -73,7 +77,11 @@ Friend Module Ui
     End Function
 
     Friend Function Log(ByVal main As mainForm) As List(Of String)
-        Return main.status.lbStatus.Items.Cast(Of String).ToList()
+        Try
+            Return main.status.lbStatus.Items.Cast(Of String).ToList()
+        Catch ex As InvalidOperationException 'the watcher's thread added a line meanwhile
+            Return Log(main)
+        End Try
     End Function
 
     ' The Status Log once it holds line, or after 15 s without it.

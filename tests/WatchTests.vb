@@ -38,9 +38,10 @@ Public Class WatchTests
         Dim folder As String = NewFolder()
         Save("autoDirectory", folder)
         Save("settleTime", "1")
+        ' The window of another program stands for iTunes, as xmessage does in the README.
+        Dim iTunes As Process = Process.Start("xmessage", "-title iTunes stand-in")
         Run(Sub(main)
-                Dim iTunes As New Form With {.Text = "iTunes"}
-                iTunes.Show()
+                Assert.True(WaitFor(Function() main.FindWindowA(Nothing, "iTunes") <> IntPtr.Zero))
                 main.Show()
                 Dim file As String = IO.Path.Combine(folder, "a.m4v")
                 IO.File.WriteAllText(file, "")
@@ -48,6 +49,7 @@ Public Class WatchTests
                 Assert.Contains("Sync command sent to Apple TV", Logged(main, "Sync command sent to Apple TV"))
                 Assert.False(main.tmrSettle.Enabled)
             End Sub)
+        iTunes.Kill()
     End Sub
 
     <Fact>
