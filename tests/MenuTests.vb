@@ -3,10 +3,8 @@ Public Class MenuTests
 
     <Fact>
     Public Sub PreferencesCancelChangesNothingAndOkSavesAndWatchesTheNewFolder()
-        Dim folder As String = NewFolder()
+        Dim folder As String = SavedFolder("5")
         Dim chosen As String = NewFolder()
-        Save("autoDirectory", folder)
-        Save("settleTime", "5")
         Run(Sub(main)
                 main.Show()
                 Dim pressOk As Boolean = False
@@ -28,15 +26,13 @@ Public Class MenuTests
                 Assert.Equal(7, main.settleTime)
                 Assert.Equal("Watching " & chosen, Log(main).Last())
                 IO.File.WriteAllText(IO.Path.Combine(chosen, "b.m4v"), "")
-                Assert.Contains("b.m4v was added.", Logged(main, "b.m4v was added."))
+                ExpectLogged(main, "b.m4v was added.")
             End Sub)
     End Sub
 
     <Fact>
     Public Sub StatusLogShowsTheMessagesAndClearEmptiesIt()
-        Dim folder As String = NewFolder()
-        Save("autoDirectory", folder)
-        Save("settleTime", "5")
+        Dim folder As String = SavedFolder("5")
         Run(Sub(main)
                 main.Show()
                 Dim shown As New List(Of String)
@@ -55,7 +51,7 @@ Public Class MenuTests
     <Fact>
     Public Sub HelpFileLiesBesideTheProgram()
         Run(Sub(main)
-                Dim boxes = MessageBoxes() 'Mono's Help.ShowHelp tells in a box that it has no viewer
+                MessageBoxes() 'Mono's Help.ShowHelp tells in a box that it has no viewer
                 main.HelpToolStripMenuItem.PerformClick()
                 Dim programFolder As String = IO.Path.GetDirectoryName(GetType(mainForm).Assembly.Location)
                 Assert.True(IO.File.Exists(IO.Path.Combine(programFolder, "iTunesWatcher.chm")))
@@ -64,8 +60,7 @@ Public Class MenuTests
 
     <Fact>
     Public Sub ExitClosesTheProgramAndTakesTheTrayIconAway()
-        Save("autoDirectory", NewFolder())
-        Save("settleTime", "5")
+        SavedFolder("5")
         Run(Sub(main)
                 main.Show()
                 main.cmnuExit.PerformClick()

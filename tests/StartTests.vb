@@ -3,9 +3,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartWatchesTheSavedFolder()
-        Dim folder As String = NewFolder()
-        Save("autoDirectory", folder)
-        Save("settleTime", "5")
+        Dim folder As String = SavedFolder("5")
         Run(Sub(main)
                 Dim boxes = MessageBoxes()
                 main.Show()
@@ -49,7 +47,7 @@ Public Class StartTests
                 Assert.Equal(folder, main.GetSetting("autoDirectory"))
                 Assert.Equal("5", main.GetSetting("settleTime"))
                 IO.File.WriteAllText(IO.Path.Combine(folder, "a.m4v"), "")
-                Assert.Contains("a.m4v was added.", Logged(main, "a.m4v was added."))
+                ExpectLogged(main, "a.m4v was added.")
                 WaitFor(Function() False, 1)
                 Assert.Single(Log(main).Where(Function(line) line = "a.m4v was added."))
             End Sub)

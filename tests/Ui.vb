@@ -39,6 +39,14 @@ Friend Module Ui
         Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
     End Function
 
+    ' A new folder, saved with the settle time as the settings to start with.
+    Friend Function SavedFolder(ByVal settleTime As String) As String
+        Dim folder As String = NewFolder()
+        Save("autoDirectory", folder)
+        Save("settleTime", settleTime)
+        Return folder
+    End Function
+
     ' Pumps the thread's messages until done holds or the seconds pass; returns done.
     Friend Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
         Dim deadline As Date = Now.AddSeconds(seconds)
@@ -84,11 +92,11 @@ Friend Module Ui
         End Try
     End Function
 
-    ' The Status Log once it holds line, or after 15 s without it.
-    Friend Function Logged(ByVal main As mainForm, ByVal line As String) As List(Of String)
+    ' Waits up to 15 s for line in the Status Log.
+    Friend Sub ExpectLogged(ByVal main As mainForm, ByVal line As String)
         WaitFor(Function() Log(main).Contains(line))
-        Return Log(main)
-    End Function
+        Assert.Contains(line, Log(main))
+    End Sub
 End Module
 
 ' xunit makes one instance a test: each starts with no saved settings.
