@@ -43,9 +43,9 @@ Public Class mainForm
     Delegate Sub AddLBCallback(ByVal [s] As String)
 
     Friend Sub AddLBItem(ByVal s As String)
-        If Me.status.lbStatus.InvokeRequired Then
+        If Me.InvokeRequired Then
             Dim d As New AddLBCallback(AddressOf AddLBItem)
-            Me.status.lbStatus.Invoke(d, New Object() {s})
+            Me.Invoke(d, New Object() {s})
         Else
             Me.status.lbStatus.Items.Add(s)
             Me.niWatcher.Text = Strings.Left(s, 63) 'A tray tooltip must be shorter than 64 characters
@@ -182,7 +182,11 @@ Public Class mainForm
             rroot = rroot.OpenSubKey("Software\GarteBex\iTunesWatcher", needWrite)
             If rroot Is Nothing Then 'Cannot open the registry, program not run as this user, check if installed
                 rroot = Microsoft.Win32.Registry.LocalMachine
-                rroot = rroot.OpenSubKey("Software\GarteBex\iTunesWatcher", needWrite)
+                Try
+                    rroot = rroot.OpenSubKey("Software\GarteBex\iTunesWatcher", needWrite)
+                Catch ex As Security.SecurityException 'Only an administrator may write the machine's key; others read it
+                    rroot = rroot.OpenSubKey("Software\GarteBex\iTunesWatcher", False)
+                End Try
                 If rroot Is Nothing Then
                     rroot = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\GarteBex\iTunesWatcher")
                 End If

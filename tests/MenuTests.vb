@@ -4,8 +4,10 @@ Public Class MenuTests
     <Fact>
     Public Sub PreferencesCancelChangesNothingAndOkSavesAndWatchesTheNewFolder()
         Dim folder As String = SavedFolder("5")
+        IO.Directory.Delete(folder) 'the start watches no folder
         Dim chosen As String = NewFolder()
         Run(Sub(main)
+                MessageBoxes()
                 main.Show()
                 Dim pressOk As Boolean = False
                 Dim prefs = Answer("Preferences",

@@ -85,11 +85,7 @@ Friend Module Ui
     End Function
 
     Friend Function Log(ByVal main As mainForm) As List(Of String)
-        Try
-            Return main.status.lbStatus.Items.Cast(Of String).ToList()
-        Catch ex As InvalidOperationException 'the watcher's thread added a line meanwhile
-            Return Log(main)
-        End Try
+        Return main.status.lbStatus.Items.Cast(Of String).ToList()
     End Function
 
     ' Waits up to 15 s for line in the Status Log.
