@@ -23,7 +23,7 @@ Partial Class StatusLog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lbStatus = New System.Windows.Forms.ListBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnClear = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'lbStatus
@@ -38,22 +38,22 @@ Partial Class StatusLog
         Me.lbStatus.Size = New System.Drawing.Size(412, 238)
         Me.lbStatus.TabIndex = 0
         '
-        'Button1
+        'btnClear
         '
-        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Location = New System.Drawing.Point(158, 260)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(101, 27)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "Clear"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnClear.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnClear.Location = New System.Drawing.Point(158, 260)
+        Me.btnClear.Name = "btnClear"
+        Me.btnClear.Size = New System.Drawing.Size(101, 27)
+        Me.btnClear.TabIndex = 1
+        Me.btnClear.Text = "Clear"
+        Me.btnClear.UseVisualStyleBackColor = True
         '
         'StatusLog
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(444, 292)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnClear)
         Me.Controls.Add(Me.lbStatus)
         Me.Name = "StatusLog"
         Me.Text = "Status Log"
@@ -61,5 +61,5 @@ Partial Class StatusLog
 
     End Sub
     Friend WithEvents lbStatus As System.Windows.Forms.ListBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnClear As System.Windows.Forms.Button
 End Class

@@ -41,7 +41,7 @@ Public Class MenuTests
                 Answer("StatusLog",
                     Sub(log)
                         shown.AddRange(main.status.lbStatus.Items.Cast(Of String))
-                        main.status.Button1.PerformClick()
+                        main.status.btnClear.PerformClick()
                         log.Close()
                     End Sub)
                 main.cmnuStatusLog.PerformClick()
