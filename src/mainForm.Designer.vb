@@ -26,26 +26,26 @@ Partial Class mainForm
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(mainForm))
         Me.tmrSettle = New System.Windows.Forms.Timer(Me.components)
         Me.niWatcher = New System.Windows.Forms.NotifyIcon(Me.components)
-        Me.mnuHelp = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mnuTray = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmnuExit = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuPreferences = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuStatusLog = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuHelp.SuspendLayout()
+        Me.mnuTray.SuspendLayout()
         Me.SuspendLayout()
         '
         'niWatcher
         '
-        Me.niWatcher.ContextMenuStrip = Me.mnuHelp
+        Me.niWatcher.ContextMenuStrip = Me.mnuTray
         Me.niWatcher.Icon = CType(resources.GetObject("niWatcher.Icon"), System.Drawing.Icon)
         Me.niWatcher.Text = "iTunes Watcher"
         Me.niWatcher.Visible = True
         '
-        'mnuHelp
+        'mnuTray
         '
-        Me.mnuHelp.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuExit, Me.cmnuPreferences, Me.cmnuStatusLog, Me.HelpToolStripMenuItem})
-        Me.mnuHelp.Name = "ContextMenuStrip1"
-        Me.mnuHelp.Size = New System.Drawing.Size(153, 114)
+        Me.mnuTray.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuExit, Me.cmnuPreferences, Me.cmnuStatusLog, Me.HelpToolStripMenuItem})
+        Me.mnuTray.Name = "mnuTray"
+        Me.mnuTray.Size = New System.Drawing.Size(153, 114)
         '
         'cmnuExit
         '
@@ -81,13 +81,13 @@ Partial Class mainForm
         Me.ShowInTaskbar = False
         Me.Text = "iTunes Watcher"
         Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
-        Me.mnuHelp.ResumeLayout(False)
+        Me.mnuTray.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
     Friend WithEvents tmrSettle As System.Windows.Forms.Timer
     Friend WithEvents niWatcher As System.Windows.Forms.NotifyIcon
-    Friend WithEvents mnuHelp As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuTray As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cmnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuPreferences As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuStatusLog As System.Windows.Forms.ToolStripMenuItem
