@@ -40,7 +40,7 @@ Public Class mainForm
             AddLBItem("No folder set to watch")
         End If
     End Sub
-    Delegate Sub AddLBCallback(ByVal [s] As String)
+    Delegate Sub AddLBCallback(ByVal s As String)
 
     Friend Sub AddLBItem(ByVal s As String)
         If Me.InvokeRequired Then
@@ -51,7 +51,7 @@ Public Class mainForm
             Me.niWatcher.Text = Strings.Left(s, 63) 'A tray tooltip must be shorter than 64 characters
         End If
     End Sub
-    Delegate Sub MyMsgboxCallback(ByVal [s] As String)
+    Delegate Sub MyMsgboxCallback(ByVal s As String)
 
     Friend Sub MyMsgbox(ByVal s As String)
         If Me.InvokeRequired Then
