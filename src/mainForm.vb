@@ -198,14 +198,11 @@ Public Class mainForm
         End If
     End Function
     Friend Function GetSetting(ByVal valuename As String) As String
-        Dim rroot As Microsoft.Win32.RegistryKey = CheckRegistryRoot()
-        Dim settingValue As String = CStr(rroot.GetValue(valuename, ""))
-        Return settingValue
+        Return CStr(CheckRegistryRoot().GetValue(valuename, ""))
     End Function
 
     Friend Sub SaveSetting(ByVal valuename As String, ByVal value As String)
-        Dim rroot As Microsoft.Win32.RegistryKey = CheckRegistryRoot()
-        rroot.SetValue(valuename, value)
+        CheckRegistryRoot().SetValue(valuename, value)
     End Sub
 
 End Class
