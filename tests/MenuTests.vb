@@ -1,5 +1,5 @@
 Public Class MenuTests
-    Inherits JobTest
+    Inherits FreshSettingsTest
 
     <Fact>
     Public Sub PreferencesCancelChangesNothingAndOkSavesAndWatchesTheNewFolder()

@@ -1,5 +1,5 @@
 Public Class StartTests
-    Inherits JobTest
+    Inherits FreshSettingsTest
 
     <Fact>
     Public Sub StartWatchesTheSavedFolder()

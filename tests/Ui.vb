@@ -96,7 +96,7 @@ Friend Module Ui
 End Module
 
 ' xunit makes one instance a test: each starts with no saved settings.
-Public MustInherit Class JobTest
+Public MustInherit Class FreshSettingsTest
     Protected Sub New()
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\GarteBex", False)
     End Sub

@@ -1,5 +1,5 @@
 Public Class WatchTests
-    Inherits JobTest
+    Inherits FreshSettingsTest
 
     <Fact>
     Public Sub AddsAndDeletesAreLoggedAndADeleteStartsTheSettleTimer()
