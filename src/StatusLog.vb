@@ -1,6 +1,6 @@
 Public Class StatusLog
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
+    Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         ' Removes every entry at once; this form offers no way to delete single lines.
         lbStatus.Items.Clear()
     End Sub
